@@ -1,4 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="DLConsult.aspx.vb" Inherits="Insurance_DLConsult" %>
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="DLConsult.aspx.vb" Inherits="Insurance_DLConsult" %>
 
 <!DOCTYPE html>
 <html>
@@ -178,10 +178,13 @@ table.FloatingTable
 
     <!--//////////////////////////////////Start Right Div/////////////////////////////////////////////////-->
     
+     <div id="divOpTitle"></div>
+     <div id="divVisitInfo">
      <label id="lblVDCaption" runat="server">
                 Visit Date</label>
             <label id="lblVisitDate" runat="server">
             </label>
+     </div>
 
             
             <asp:UpdateProgress ID="updateProgress1" runat="server">
