@@ -10,6 +10,7 @@ Imports Npgsql
 Public Module Site
     Public Const Url As String = "http://127.0.0.1:8080"
     Public ReadOnly Root As String = FindRoot(AppDomain.CurrentDomain.BaseDirectory)
+    Private ReadOnly Connection As String = XDocument.Load(Path.Combine(Root, "web.config")).<configuration>.<connectionStrings>.<add>.@connectionString
 
     Sub New()
         Sql(File.ReadAllText(Path.Combine(Root, "tests", "data.sql")))
@@ -21,8 +22,7 @@ Public Module Site
 
     ''' <summary>Runs SQL on the database that web.config names.</summary>
     Public Sub Sql(ByVal sSql As String)
-        Dim sConnection As String = XDocument.Load(Path.Combine(Root, "web.config")).<configuration>.<connectionStrings>.<add>.@connectionString
-        Using oCon As New NpgsqlConnection(sConnection), oCmd As New NpgsqlCommand(sSql, oCon)
+        Using oCon As New NpgsqlConnection(Connection), oCmd As New NpgsqlCommand(sSql, oCon)
             oCon.Open()
             oCmd.ExecuteNonQuery()
         End Using
