@@ -109,7 +109,7 @@ Partial Class Insurance_DLConsult
             If oDt.Rows.Count > 0 Then
                 menuContainer.InnerHtml = sb.ToString
             Else
-                menuContainer.InnerHtml = "<div style='margin-top:10px;padding-left:10px;font-size:12px;'>There is no menu available for you. You have no rights !<div>"
+                menuContainer.InnerHtml = "<div style='margin-top:10px;padding-left:10px;font-size:12px;'>There is no menu available for you. You have no rights !</div>"
             End If
 
             Return True
@@ -165,7 +165,7 @@ Partial Class Insurance_DLConsult
 
                 oCriteria.Clear()
                 oCriteria.Add("DoCode", "=", Request("DoCode"), "")
-                oDoc = oDocBLL.Retrieve(oCriteria).ElementAtOrDefault(0)
+                oDoc = If(oDocBLL.Retrieve(oCriteria).ElementAtOrDefault(0), New DoctorDto)
 
                 sDocName = oDoc.Salutation & " " & oDoc.DocName
                 If oDoc.DocQualification <> "" Then
@@ -298,7 +298,7 @@ Partial Class Insurance_DLConsult
 
                 oCriteria.Clear()
                 oCriteria.Add("DoCode", "=", Request("DoCode"), "")
-                oDoc = oDocBLL.Retrieve(oCriteria).ElementAtOrDefault(0)
+                oDoc = If(oDocBLL.Retrieve(oCriteria).ElementAtOrDefault(0), New DoctorDto)
 
                 sDocName = oDoc.Salutation & " " & oDoc.DocName
                 If oDoc.DocQualification <> "" Then

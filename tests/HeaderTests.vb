@@ -37,11 +37,11 @@ Public Class HeaderTests
     End Sub
 
     <Fact>
-    Public Sub UnknownDoctorIsLoggedAndThePageStillRenders()
+    Public Sub UnknownPatientIsLoggedAndThePageStillRenders()
         Dim sMarker As String = Guid.NewGuid.ToString("N")
-        Dim sHtml As String = GetPage(SignIn("H1", "U1"), "pt_no=P1&DoCode=NONE&VisitNo=V1&Trace=" & sMarker)
-        Assert.Contains(">John Smith<", sHtml)
+        Dim sHtml As String = GetPage(SignIn("H1", "U1"), "pt_no=NONE&DoCode=D1&VisitNo=V1&Trace=" & sMarker)
+        Assert.Contains(">Complaints<", sHtml)
         Dim sLine As String = File.ReadLines(Path.Combine(Root, "logs", "ErrorLog.txt")).Single(Function(l) l.Contains(sMarker))
-        Assert.Matches("^\d{4}-\d\d-\d\d \d\d:\d\d:\d\d Method : LoadPatientInfo , Exception: .*NullReferenceException", sLine)
+        Assert.Matches("^\d{4}-\d\d-\d\d \d\d:\d\d:\d\d Method : LoadPatientInfo , Exception: .*IndexOutOfRangeException", sLine)
     End Sub
 End Class
