@@ -114,8 +114,8 @@ Partial Class Insurance_DLConsult
 
             Return True
         Catch ex As Exception
-            Dim evExc As New GenFunction
-            evExc.AddToLogFile("Method : " + System.Reflection.MethodBase.GetCurrentMethod.Name + " , Exception: " + ex.Message + " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            Dim oGenfunc As New GenFunction
+            oGenfunc.AddToLogFile("Method : " + System.Reflection.MethodBase.GetCurrentMethod.Name + " , Exception: " + ex.Message + " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             Return False
         End Try
     End Function
@@ -132,7 +132,7 @@ Partial Class Insurance_DLConsult
         Dim oDocBLL As New DoctorBLL
 
         Dim sDocName As String = ""
-        Dim objref As New ReferenceBLL
+        Dim oReferenceBLL As New ReferenceBLL
 
         Try
             oHospSett = oSettingBLL.GetHospitalSettings
@@ -239,8 +239,8 @@ Partial Class Insurance_DLConsult
 
                 '--Insurance Scheme Check	
                 Dim oDt1 As New DataTable
-                Dim boPharmacy As New OutPatientBLL
-                oDt1 = boPharmacy.GetPtInsuranceScheme(Request("Pt_no"), Request("VisitNo"))
+                Dim oOutPatientBLL As New OutPatientBLL
+                oDt1 = oOutPatientBLL.GetPtInsuranceScheme(Request("Pt_no"), Request("VisitNo"))
                 If oDt1.Rows.Count > 0 Then
                     If Not IsDBNull(oDt1.Rows(0)("schemeCode")) Or Not IsDBNull(oDt1.Rows(0)("InsCode")) Then
                         lblInsuranceSchemeStat.Visible = True
@@ -264,7 +264,7 @@ Partial Class Insurance_DLConsult
                     End If
                 End If
 
-                If objref.CheckEmergency(Request("VisitNo")) Then
+                If oReferenceBLL.CheckEmergency(Request("VisitNo")) Then
                     btnEmergency.Visible = True
                 Else
                     btnEmergency.Visible = False
@@ -348,7 +348,7 @@ Partial Class Insurance_DLConsult
                 lblPatientOccupation.InnerText = " "
                 lblPatientOccupation.Visible = False
 
-                If objref.CheckEmergency(Request("VisitNo")) Then
+                If oReferenceBLL.CheckEmergency(Request("VisitNo")) Then
                     btnEmergency.Visible = True
                 Else
                     btnEmergency.Visible = False
